@@ -14,19 +14,16 @@ Public Class Form1
 
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim reg As New Region
         Dim percorso As New Drawing2D.GraphicsPath
 
         Timer1.Interval = 1000
         Timer1.Enabled = True
         penna.EndCap = Drawing2D.LineCap.Triangle
 
-        percorso = New Drawing2D.GraphicsPath
         ' Clips the borderless window to a circle centred on (100,100), the same centre
         ' CalcolaPunto uses.
         percorso.AddEllipse(0, 0, 199, 199)
-        reg = New Region(percorso)
-        Me.Region = reg
+        Me.Region = New Region(percorso)
         percorso.Dispose()
 
         puntoSecondi1 = CalcolaPunto(6 * System.DateTime.Now.Second - 90, 70)
