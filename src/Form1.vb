@@ -95,8 +95,8 @@ Public Class Form1
 
         ' Stores the negated grab point inside the PictureBox; since it fills the form from (0,0),
         ' MouseMove adds it to the cursor so the grabbed spot stays under the pointer.
-        posX = 0 - e.X
-        posY = 0 - e.Y
+        posX = -e.X
+        posY = -e.Y
 
     End Sub
 
