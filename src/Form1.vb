@@ -58,12 +58,12 @@ Public Class Form1
     ''' subtract 90 to put zero at 12. Example: second 15 gives angle 0, radius 70, point (170,100).
     ''' </summary>
     Private Function CalcolaPunto(ByVal angolo As Single, ByVal raggio As Integer) As System.Drawing.Point
-        Dim g As New Point
+        Dim punto As New Point
 
         angolo = angolo * Math.PI / 180
-        g.X = (raggio * Math.Cos(angolo)) + 100
-        g.Y = (raggio * Math.Sin(angolo)) + 100
-        CalcolaPunto = g
+        punto.X = (raggio * Math.Cos(angolo)) + 100
+        punto.Y = (raggio * Math.Sin(angolo)) + 100
+        CalcolaPunto = punto
     End Function
 
     Private Sub PBClock_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles PBClock.DoubleClick
